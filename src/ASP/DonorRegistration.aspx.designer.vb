@@ -7,6 +7,7 @@ Namespace ASP
 
     Public Class bloodbank_donorregistration_aspx
         Inherits Global.BloodBank_DonorRegistration
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -1848,7 +1849,6 @@ Namespace ASP
             UPDpanel = ctrl
             ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
             ctrl.ID = "UPDpanel"
-            CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
             __BuildControl__control48(ctrl.Triggers)
             Return ctrl
         End Function
