@@ -40,7 +40,7 @@ PY
 
 database() {
   pg_ctlcluster 15 main start 2>/dev/null || true
-  runuser -u postgres -- psql -q -c "SET client_min_messages = warning" -c "DROP DATABASE IF EXISTS bloodbank" -c "DROP ROLE IF EXISTS bloodbank" \
+  runuser -u postgres -- psql -q -c "SET client_min_messages = warning" -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS bloodbank WITH (FORCE)" -c "DROP ROLE IF EXISTS bloodbank" \
     -c "CREATE ROLE bloodbank LOGIN PASSWORD 'bloodbank'" -c "CREATE DATABASE bloodbank OWNER bloodbank"
   PGPASSWORD=bloodbank psql -q -h 127.0.0.1 -U bloodbank -d bloodbank -v ON_ERROR_STOP=1 \
     -v sms_url="http://127.0.0.1:$SMS_PORT/ChatbotService.aspx" -f src/Database/BloodBank.sql

@@ -1346,8 +1346,9 @@ Partial Public Class BloodBank_DonorRegistration
             Gender = _Table.Rows(0)("SAC_SEX").ToString
             If Gender = "O" Then
                 cmbGender.SelectedValue = "Select"
+            Else
+                cmbGender.SelectedValue = Gender
             End If
-            cmbGender.SelectedValue = Gender
         End If
         txtRelation.Disabled = True
         chkPatient.Enabled = False

@@ -40,7 +40,7 @@ CREATE TABLE questionnaire (
 
 CREATE TABLE donor (
     dnc_code varchar(30) NOT NULL, ho_code varchar(10) NOT NULL, id_year int, id_number int NOT NULL,
-    sa_code varchar(10), dnc_name varchar(100) NOT NULL, dnc_sex char(1),
+    sa_code varchar(10), dnc_name varchar(100), dnc_sex char(1),
     dnc_add1 varchar(40), dnc_add2 varchar(40), dnc_add3 varchar(40), dnc_add4 varchar(30),
     dnc_dob date, dnc_age int, dnc_nationality varchar(40), nc_code varchar(40), st_code varchar(30),
     dnc_occupation varchar(50), dnc_married char(1), dnc_relationstatus char(1), dnc_relation varchar(70),
