@@ -704,6 +704,7 @@ Partial Public Class BloodBank_DonorRegistration
             RunScript("loadTabs();", True)
             resetCHKdisabilities()
 
+            hidgender.Value = _Table.Rows(0).Item("DNC_SEX").ToString.Trim
             LoadDonorQuestionnaire(_Table.Rows(0).Item("DNC_SEX").ToString.Trim, DonorID, "E")
             RefillData(DonorID, _Table.Rows(0).Item("DNC_SEX"))
         Catch ex As Exception

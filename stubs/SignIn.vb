@@ -21,7 +21,7 @@ Namespace Stubs
                 Return
             End If
             context.Response.ContentType = "text/html"
-            context.Response.Write("<!DOCTYPE html><html><head><title>Sign in (stand-in)</title></head><body><h3>Sign in (stand-in)</h3>" &
+            context.Response.Write("<!DOCTYPE html><html><head><title>Sign in (stand-in)</title><link rel=""icon"" href=""data:,"" /></head><body><h3>Sign in (stand-in)</h3>" &
                 "<form method=""post"" action=""?ReturnUrl=" & HttpUtility.HtmlAttributeEncode(HttpUtility.UrlEncode(_returnUrl)) & """>" &
                 "<p>User code <input name=""UserCode"" id=""UserCode"" /></p><p>Hospital code <input name=""HoCode"" id=""HoCode"" /></p>" &
                 "<p><input type=""submit"" id=""SignIn"" value=""Sign in"" /></p></form></body></html>")

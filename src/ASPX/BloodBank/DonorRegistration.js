@@ -181,3 +181,13 @@ function MakeSearchEnvironment() {
 function printBarCode() {
     PrintPage();
 }
+
+// Mono lists an UpdatePanel nested in a refreshed one among the panels to refresh, and the client then fails when the
+// nested one was hidden before: refresh it with its parent, as ASP.NET does
+$(function () {
+    var manager = Sys.WebForms.PageRequestManager.prototype, split = manager._splitNodeIntoArray;
+    manager._splitNodeIntoArray = function (node) {
+        var ids = split.call(this, node), children = this._childUpdatePanelIDs;
+        return node.type !== 'panelsToRefreshIDs' ? ids : $.grep(ids, function (id) { return $.inArray(id, children) < 0; });
+    };
+});
