@@ -152,7 +152,11 @@ function ShowMobileOTP() {
     $('<div></div>').text('An OTP has been sent to ' + $('#txtMobile').val() + '. Enter it in the OTP box and verify.').dialog({
         title: 'Verify mobile number', width: 400,
         buttons: {
-            Verify: function () { $(this).dialog('close').remove(); verifyOtp(); },
+            Verify: function () {
+                if (verifyOtp()) {
+                    $(this).dialog('close').remove();
+                }
+            },
             'Resend OTP': function () { $(this).dialog('close').remove(); $('#BtnResend').click(); }
         }
     });
@@ -161,9 +165,10 @@ function ShowMobileOTP() {
 function verifyOtp() {
     if ($.trim($('#txtOtp').val()) !== '' && $.trim($('#txtOtp').val()) === $('#hidOTP').val()) {
         $('#btBillSave').click();
-    } else {
-        ShowError('Warning', 'Invalid OTP');
+        return true;
     }
+    ShowError('Warning', 'Invalid OTP');
+    return false;
 }
 
 // back to the calling screen with the chosen donor
