@@ -74,8 +74,9 @@ case "${1:-}" in
   test)
     start
     status=0
-    SITE="http://127.0.0.1:$PORT" SMS="http://127.0.0.1:$SMS_PORT" dotnet test tests/Tests.vbproj -nologo || status=$?
+    SITE="http://127.0.0.1:$PORT" SMS="http://127.0.0.1:$SMS_PORT" dotnet test tests/Tests.vbproj -nologo | tee "$RUN/test.log" || status=$?
     stop
+    sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\),.*/\2 passed, \1 failed/p' "$RUN/test.log"
     exit $status ;;
   *) echo "usage: $0 start|test|stop" >&2; exit 2 ;;
 esac

@@ -1352,7 +1352,6 @@ Partial Public Class BloodBank_DonorRegistration
             End If
         End If
         txtRelation.Disabled = True
-        chkPatient.Enabled = False
         txtPatientID.Disabled = True
         txtEmail.Disabled = True
     End Sub
