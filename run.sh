@@ -39,7 +39,7 @@ PY
 }
 
 database() {
-  pg_ctlcluster 15 main start 2>/dev/null || true
+  pg_ctlcluster $(pg_lsclusters -h | awk "NR == 1 {print \$1, \$2}") start 2>/dev/null || true
   runuser -u postgres -- psql -q -c "SET client_min_messages = warning" -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS bloodbank WITH (FORCE)" -c "DROP ROLE IF EXISTS bloodbank" \
     -c "CREATE ROLE bloodbank LOGIN PASSWORD 'bloodbank'" -c "CREATE DATABASE bloodbank OWNER bloodbank"
   PGPASSWORD=bloodbank psql -q -h 127.0.0.1 -U bloodbank -d bloodbank -v ON_ERROR_STOP=1 \
@@ -65,7 +65,7 @@ start() {
 stop() {
   for f in fastcgi sms; do [ -f "$RUN/$f.pid" ] && kill -- -"$(cat "$RUN/$f.pid")" 2>/dev/null; rm -f "$RUN/$f.pid"; done
   [ -f "$RUN/nginx.pid" ] && nginx -c "$RUN/nginx.conf" -s stop 2>/dev/null
-  pg_ctlcluster 15 main stop 2>/dev/null || true
+  pg_ctlcluster $(pg_lsclusters -h | awk "NR == 1 {print \$1, \$2}") stop 2>/dev/null || true
 }
 
 case "${1:-}" in

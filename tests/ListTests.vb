@@ -4,6 +4,12 @@ Imports Xunit
 Public Class ListTests
     Inherits Site
 
+    ''' <summary>Clicks what takes the browser away from the screen and waits until it has gone.</summary>
+    Private Async Function LeaveScreenBy(selector As String) As Task
+        Await Page.ClickAsync(selector)
+        Await Page.WaitForURLAsync(Function(address) Not New Uri(address).AbsolutePath.EndsWith("/DonorRegistration.aspx"))
+    End Function
+
     <Fact>
     Public Async Function ViewListsTheHospitalsDonorsAPageAtATime() As Task
         Dim _hoCode = "P" & New Random().Next(100000)
@@ -64,7 +70,7 @@ Public Class ListTests
         Await Open(_hoCode, "gobackto=searchid&Mode=S")
         Await Act(Function() Page.ClickAsync("#btnViewRegistered"))
         Assert.Equal("../img/Confirm.png", Await Page.GetAttributeAsync("#grdCampDetails input[type=image]", "src"))
-        Await Page.RunAndWaitForNavigationAsync(Function() Page.ClickAsync("#grdCampDetails input[type=image]"))
+        Await LeaveScreenBy("#grdCampDetails input[type=image]")
         Assert.EndsWith("/ASPX/BloodBank/DonorScreening.aspx?Mode=S&searchid=" & _id, Page.Url)
     End Function
 
@@ -76,7 +82,7 @@ Public Class ListTests
         Await FillDonor(Unique("Returned"))
         Await Save()
         Await Page.CheckAsync("#ChkYes_1")
-        Await Page.RunAndWaitForNavigationAsync(Function() Page.ClickAsync("#btnSave"))
+        Await LeaveScreenBy("#btnSave")
         Assert.EndsWith("/ASPX/BloodBank/DonorScreening.aspx?Mode=N&searchid=" & _shownId, Page.Url)
     End Function
 
@@ -88,7 +94,7 @@ Public Class ListTests
             Await Open(_hoCode, "gobackto=screening&Mode=P")
             Await Act(Function() Page.ClickAsync("#btnViewRegistered"))
             Await Act(Function() Page.ClickAsync("#grdCampDetails input[type=image]"))
-            Await Page.RunAndWaitForNavigationAsync(Function() Page.ClickAsync(_button))
+            Await LeaveScreenBy(_button)
             Assert.EndsWith("/ASPX/BloodBank/DonorScreening.aspx?Mode=P&searchid=" & _id & "&PrintBarcode=button&HoCode=" & _hoCode, Page.Url)
         Next
     End Function
@@ -96,8 +102,8 @@ Public Class ListTests
     <Fact>
     Public Async Function CloseLeavesTheScreen() As Task
         Await Open("H1")
-        Await Page.RunAndWaitForNavigationAsync(Function() Page.ClickAsync("#btnRegClose"))
-        Assert.DoesNotContain("DonorRegistration.aspx", New Uri(Page.Url).AbsolutePath)
+        Await LeaveScreenBy("#btnRegClose")
+        Assert.EndsWith("/ASPX/SignIn.aspx", New Uri(Page.Url).AbsolutePath)
     End Function
 
 End Class
