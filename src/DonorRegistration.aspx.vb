@@ -245,6 +245,7 @@ Partial Public Class BloodBank_DonorRegistration
 
             Catch ex As Exception
                 Dim _genFunc As New GenFunction
+                RunScript("ShowError('Error','Something went wrong');")
                 _genFunc.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             End Try
         End If
@@ -347,7 +348,7 @@ Partial Public Class BloodBank_DonorRegistration
 
         Catch ex As Exception
             RunScript("ShowError('Error','Something went wrong');")
-            Return False
+            Return True
         End Try
     End Function
 
@@ -1331,7 +1332,7 @@ Partial Public Class BloodBank_DonorRegistration
                 hidmandatory.Value = "N"
             End If
         Catch ex As Exception
-            _genFunc.RunScript(Me, "ShowError('Error','Failed to load mandatory fields'", True)
+            _genFunc.RunScript(Me, "ShowError('Error','Failed to load mandatory fields');", True)
             _genFunc.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
@@ -1376,7 +1377,6 @@ Partial Public Class BloodBank_DonorRegistration
         min = 100000
         max = 999999
         Session("OTPCode") = GetSecureRandom(min, max)
-        hidOTP.Value = Session("OTPCode")
 
         AuthId = "YOUR_SMS_AUTH_ID"
         Dim OTP_Message As String = "Thank you for registering with " & _HospitalDto.HospitalName & ". " + Convert.ToString(Session("OTPCode")) + " is your verification code to verify your mobile number."
@@ -1401,6 +1401,7 @@ Partial Public Class BloodBank_DonorRegistration
                 _genFunc.RunScript(Me, "ShowError('Warning','Failed tosend Otp ! ');", True)
             End If
         Else
+            Session("OTPCode") = Nothing
             _genFunc.RunScript(Me, "$('#btBillSave').click();", True)
         End If
     End Sub
@@ -1425,6 +1426,10 @@ Partial Public Class BloodBank_DonorRegistration
             Dim _BloodBankDonorDQ As List(Of BloodBankDonorQuestionnaire)
             Dim _genFunc As New GenFunction
             Dim _bloodgroupCode As String = ""
+            If Not IsNothing(Session("OTPCode")) AndAlso txtOtp.Value.Trim <> Session("OTPCode").ToString Then
+                RunScript("ShowMobileOTP(); ShowError('Warning','Invalid OTP');", True)
+                Exit Sub
+            End If
             _Bloodbankbll = New BloodBankBLL
             _BloodBankDonorDQ = New List(Of BloodBankDonorQuestionnaire)
             _BloodBankDonorDto.Salution = cmbtitle.SelectedValue
@@ -1485,6 +1490,7 @@ Partial Public Class BloodBank_DonorRegistration
             ElseIf DRPbloodGroups.SelectedIndex <> 0 AndAlso DRPBloodPolarity.SelectedIndex <> 0 Then
                 _BloodBankDonorDto.NameBloodGroup = DRPbloodGroups.SelectedItem.Text.Trim
                 _BloodBankDonorDto.RHtypeBloodGroup = DRPBloodPolarity.SelectedValue
+                _bloodgroupCode = UCase(Convert.ToString(_Bloodbankbll.GetBloodGroupExistStatus(DRPbloodGroups.SelectedItem.Text, DRPBloodPolarity.SelectedValue)))
                 If Len(Trim(_bloodgroupCode)) > 0 Then
                     _BloodBankDonorDto.BloodGroup = _bloodgroupCode
                 End If
@@ -1549,7 +1555,7 @@ Partial Public Class BloodBank_DonorRegistration
                     If Not IsNothing(_NewText) Then
 
                         BloodDQ.CCC_YESANS = _NewText.Text
-                    Else
+                    ElseIf IsNothing(_NoTextBox) Then
                         BloodDQ.CCC_NOANS = ""
                     End If
                     BloodDQ.ModuleCode = "BB"
@@ -1597,7 +1603,7 @@ Partial Public Class BloodBank_DonorRegistration
                     If BloodDQ.CCC_YESANS = "" Then
                         If Not IsNothing(_NewText) Then
                             BloodDQ.CCC_YESANS = _NewText.Text
-                        Else
+                        ElseIf IsNothing(_NoTextBox) Then
                             BloodDQ.CCC_NOANS = ""
                         End If
                     End If
@@ -1683,6 +1689,7 @@ Partial Public Class BloodBank_DonorRegistration
                 _Done = _Bloodbankbll.InsertBloodBankDonors(_BloodBankDonorDto, "0", _BloodBankDonorDQ, Trim(Session("HoCode")))
             End If
             If _Done Then
+                Session("OTPCode") = Nothing
                 RunScript("ShowSuccess();")
                 If (Request("gobackto").Trim.ToLower) = "newdonor" Then 'when coming back from other screen
                     hidEditval.Value = divDonorid.InnerText.ToString()
@@ -1701,6 +1708,7 @@ Partial Public Class BloodBank_DonorRegistration
 
 
         Catch ex As Exception
+            RunScript("ShowError('Warning','Sorry, Unable to save...Something went wrong ');")
             _genFunc.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
 
         End Try

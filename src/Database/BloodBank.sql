@@ -85,9 +85,10 @@ INSERT INTO patient VALUES
      'Indian', NULL, 'Tamil Nadu', 'Single', '9000000004', NULL, NULL, NULL, 'N', 'N', 'Allergic to penicillin');
 
 INSERT INTO questionnaire VALUES
-    (1, 'BB', 'Are you feeling well today?', '', 'C', 'M', NULL, NULL, NULL, 'A'),
+    (1, 'BB', 'Are you feeling well today?', '', 'C', 'M', 'Y', NULL, 'What is wrong?', 'A'),
     (2, 'BB', 'Have you taken any medicine in the last 7 days?', '', 'C', 'M', 'Y', 'Which medicine?', NULL, 'A'),
     (3, 'BB', 'Have you had a tattoo in the last 6 months?', '', 'C', 'M', NULL, NULL, NULL, 'A'),
     (4, 'BB', 'When did you last donate blood?', '', 'T', 'M', NULL, NULL, NULL, 'A'),
     (5, 'BB', 'Are you pregnant or breastfeeding?', '', 'C', 'F', NULL, NULL, NULL, 'A'),
-    (6, 'BB', 'Date of your last menstrual period', '', 'T', 'F', NULL, NULL, NULL, 'A');
+    (6, 'BB', 'Date of your last menstrual period', '', 'T', 'F', NULL, NULL, NULL, 'A'),
+    (7, 'BB', 'Did you sleep well last night?', '', 'C', 'M', 'Y', NULL, 'How many hours did you sleep?', 'A');

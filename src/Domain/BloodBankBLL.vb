@@ -78,14 +78,10 @@ Namespace Cylaza.Mediware.CAS.Domain
             Try
                 Using _con = Db.Connect()
                     Using _tran = _con.BeginTransaction()
-                        Dim _bloodGroup As Object = donor.BloodGroup
-                        If String.IsNullOrEmpty(donor.BloodGroup) AndAlso Not String.IsNullOrEmpty(donor.RHtypeBloodGroup) Then
-                            _bloodGroup = GetBloodGroupExistStatus(donor.NameBloodGroup, donor.RHtypeBloodGroup)
-                        End If
                         Dim _values As Object() = {hoCode, editId, donor.Salution, donor.DonorName, donor.Gender, donor.Address1, donor.Street_Add2, donor.Location_Add3,
                             donor.City_Add4, donor.DOB, donor.age, donor.Nationality, donor.NC_CODE, donor.ST_CODE, donor.Occupation, donor.Married.ToString,
                             donor.RelationStatus.ToString, donor.Relation, donor.PatientStatus.ToString, donor.PatientID, donor.Mobile, donor.LandPhone,
-                            donor.WorkPhone, donor.Email, donor.Weight, _bloodGroup, donor.NameBloodGroup, donor.RHtypeBloodGroup, donor.RegDate,
+                            donor.WorkPhone, donor.Email, donor.Weight, donor.BloodGroup, donor.NameBloodGroup, donor.RHtypeBloodGroup, donor.RegDate,
                             donor.DonorType, donor.camp, donor.User, donor.Regptno, Nothing, 0}
                         Dim _columns As String = "sa_code = @p2, dnc_name = @p3, dnc_sex = @p4, dnc_add1 = @p5, dnc_add2 = @p6, dnc_add3 = @p7, dnc_add4 = @p8, " &
                             "dnc_dob = @p9, dnc_age = @p10, dnc_nationality = @p11, nc_code = @p12, st_code = @p13, dnc_occupation = @p14, dnc_married = @p15, " &

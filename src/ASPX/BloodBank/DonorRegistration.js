@@ -162,8 +162,9 @@ function ShowMobileOTP() {
     });
 }
 
+// the server checks the code against the one it sent
 function verifyOtp() {
-    if ($.trim($('#txtOtp').val()) !== '' && $.trim($('#txtOtp').val()) === $('#hidOTP').val()) {
+    if ($.trim($('#txtOtp').val()) !== '') {
         $('#btBillSave').click();
         return true;
     }
