@@ -1426,7 +1426,7 @@ Partial Public Class BloodBank_DonorRegistration
             Dim _BloodBankDonorDQ As List(Of BloodBankDonorQuestionnaire)
             Dim _genFunc As New GenFunction
             Dim _bloodgroupCode As String = ""
-            If Not IsNothing(Session("OTPCode")) AndAlso txtOtp.Value.Trim <> Session("OTPCode").ToString Then
+            If hidSendOtp.Value = "Y" AndAlso Not IsNothing(Session("OTPCode")) AndAlso txtOtp.Value.Trim <> Session("OTPCode").ToString Then
                 RunScript("ShowMobileOTP(); ShowError('Warning','Invalid OTP');", True)
                 Exit Sub
             End If
