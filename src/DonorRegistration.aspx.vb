@@ -1116,7 +1116,7 @@ Partial Public Class BloodBank_DonorRegistration
                     Dim _CheckCell As HtmlTableCell
                     Dim _NoAnsText As TextBox
                     Dim _YesAnsText As TextBox
-                    Dim _DonorTypeAnswer() As Data.DataRow
+                    Dim _DonorAnswer() As Data.DataRow
 
                     _YesCheckbox = DirectCast(PlhQuestionnaire.FindControl("ChkYesW_" + _foundRows(k).Item("CCN_SLNO").ToString), CheckBox)
                     _NoCheckbox = DirectCast(PlhQuestionnaire.FindControl("ChkNoW_" + _foundRows(k).Item("CCN_SLNO").ToString), CheckBox)
@@ -1125,41 +1125,41 @@ Partial Public Class BloodBank_DonorRegistration
                     _CheckCell = DirectCast(PlhQuestionnaire.FindControl("TdAnsTy_" + _foundRows(k).Item("CCN_SLNO").ToString), HtmlTableCell)
                     Dim _NewText As TextBox = DirectCast(PlhQuestionnaire.FindControl("txtAddtextW_" + _foundRows(k).Item("CCN_SLNO").ToString), TextBox)
 
-                    _DonorTypeAnswer = _ChildTable.Select("[CCN_SLNO]=" & _foundRows(k).Item("CCN_SLNO") & "")
-                    If _DonorTypeAnswer.Count > 0 Then
-                        If _DonorTypeAnswer(0).Item("CCC_ANSWER") = "Y" Then
+                    _DonorAnswer = _ChildTable.Select("[CCN_SLNO]=" & _foundRows(k).Item("CCN_SLNO") & "")
+                    If _DonorAnswer.Count > 0 Then
+                        If _DonorAnswer(0).Item("CCC_ANSWER") = "Y" Then
                             If Not IsNothing(_YesCheckbox) Then
                                 _YesCheckbox.Checked = True
                                 If Not IsNothing(_NoCheckbox) Then
                                 End If
                             End If
-                        ElseIf _DonorTypeAnswer(0).Item("CCC_ANSWER") = "N" Then
+                        ElseIf _DonorAnswer(0).Item("CCC_ANSWER") = "N" Then
                             If Not IsNothing(_NoCheckbox) Then
                                 _NoCheckbox.Checked = True
                                 If Not IsNothing(_YesCheckbox) Then
                                 End If
                             End If
                         End If
-                        If Not IsDBNull(_DonorTypeAnswer(0).Item("CCC_NOANS")) Then
-                            If _DonorTypeAnswer(0).Item("CCC_CONTROLTYPE") = "C" Then
+                        If Not IsDBNull(_DonorAnswer(0).Item("CCC_NOANS")) Then
+                            If _DonorAnswer(0).Item("CCC_CONTROLTYPE") = "C" Then
                                 If Not IsNothing(_NoAnsText) Then
-                                    _NoAnsText.Text = _DonorTypeAnswer(0).Item("CCC_NOANS")
+                                    _NoAnsText.Text = _DonorAnswer(0).Item("CCC_NOANS")
                                 End If
                             Else
                                 If Not IsNothing(_NewText) Then
-                                    _NewText.Text = _DonorTypeAnswer(0).Item("CCC_NOANS")
+                                    _NewText.Text = _DonorAnswer(0).Item("CCC_NOANS")
                                 End If
                             End If
                         End If
-                        If Not IsDBNull(_DonorTypeAnswer(0).Item("CCC_YESANS")) Then
-                            If _DonorTypeAnswer(0).Item("CCC_CONTROLTYPE") = "C" Then
+                        If Not IsDBNull(_DonorAnswer(0).Item("CCC_YESANS")) Then
+                            If _DonorAnswer(0).Item("CCC_CONTROLTYPE") = "C" Then
                                 If Not IsNothing(_YesAnsText) Then
-                                    _YesAnsText.Text = _DonorTypeAnswer(0).Item("CCC_YESANS")
+                                    _YesAnsText.Text = _DonorAnswer(0).Item("CCC_YESANS")
                                 End If
                             Else
 
                                 If Not IsNothing(_NewText) Then
-                                    _NewText.Text = _DonorTypeAnswer(0).Item("CCC_YESANS")
+                                    _NewText.Text = _DonorAnswer(0).Item("CCC_YESANS")
                                 End If
                             End If
                         End If
