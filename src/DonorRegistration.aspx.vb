@@ -1031,7 +1031,6 @@ Partial Public Class BloodBank_DonorRegistration
                             _NewText.Text = ""
                             _NewText.ID = "txtAddtextW_" + _foundRows(k).Item("CCN_SLNO").ToString
                             _NewText.CssClass = "NewText"
-                            Dim _Stascode As String = _foundRows(k).Item("CCC_STATUS").ToString
                             _CheckCell.Controls.Add(_NewText)
                             _CheckCell.Controls.Add(New LiteralControl("&nbsp;"))
 
@@ -1095,8 +1094,7 @@ Partial Public Class BloodBank_DonorRegistration
         If Val(hidEditval.Value) > 0 Then
             RefillData(hidEditval.Value, cmbGender.SelectedValue)
         End If
-        Dim _genFunc1 As New GenFunction
-        _genFunc1.RunScript(Me, " $('#DivQuestion').show();", False)
+        _genFunc.RunScript(Me, " $('#DivQuestion').show();", False)
     End Sub
 
     Private Sub RefillData(ByVal DonorNo As String, Gender As String)
@@ -1113,7 +1111,6 @@ Partial Public Class BloodBank_DonorRegistration
                 For k As Integer = 0 To _foundRows.Count - 1
                     Dim _YesCheckbox As CheckBox
                     Dim _NoCheckbox As CheckBox
-                    Dim _CheckCell As HtmlTableCell
                     Dim _NoAnsText As TextBox
                     Dim _YesAnsText As TextBox
                     Dim _DonorAnswer() As Data.DataRow
@@ -1122,7 +1119,6 @@ Partial Public Class BloodBank_DonorRegistration
                     _NoCheckbox = DirectCast(PlhQuestionnaire.FindControl("ChkNoW_" + _foundRows(k).Item("CCN_SLNO").ToString), CheckBox)
                     _YesAnsText = DirectCast(PlhQuestionnaire.FindControl("TextYesW_" + _foundRows(k).Item("CCN_SLNO").ToString), TextBox)
                     _NoAnsText = DirectCast(PlhQuestionnaire.FindControl("TextNoW_" + _foundRows(k).Item("CCN_SLNO").ToString), TextBox)
-                    _CheckCell = DirectCast(PlhQuestionnaire.FindControl("TdAnsTy_" + _foundRows(k).Item("CCN_SLNO").ToString), HtmlTableCell)
                     Dim _NewText As TextBox = DirectCast(PlhQuestionnaire.FindControl("txtAddtextW_" + _foundRows(k).Item("CCN_SLNO").ToString), TextBox)
 
                     _DonorAnswer = _ChildTable.Select("[CCN_SLNO]=" & _foundRows(k).Item("CCN_SLNO") & "")
@@ -1172,19 +1168,15 @@ Partial Public Class BloodBank_DonorRegistration
         For i As Integer = 0 To _ChildTable.Rows.Count - 1
             Dim _YesCheckbox As CheckBox
             Dim _NoCheckbox As CheckBox
-            Dim _CheckCell As HtmlTableCell
             Dim _NoAnsText As TextBox
             Dim _YesAnsText As TextBox
-            Dim Ques As Object
             Dim _NewText As TextBox
             _YesCheckbox = DirectCast(PlhQuestionnaire.FindControl("ChkYes_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), CheckBox)
             _NoCheckbox = DirectCast(PlhQuestionnaire.FindControl("ChkNo_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), CheckBox)
             _YesAnsText = DirectCast(PlhQuestionnaire.FindControl("TextYes_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), TextBox)
             _NoAnsText = DirectCast(PlhQuestionnaire.FindControl("TextNo_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), TextBox)
 
-            _CheckCell = DirectCast(PlhQuestionnaire.FindControl("TdAnsTy_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), HtmlTableCell)
             _NewText = DirectCast(PlhQuestionnaire.FindControl("txtAddtext_" + _ChildTable.Rows(i).Item("CCN_SLNO").ToString), TextBox)
-            Ques = _ChildTable.Rows(i).Item("CCN_SLNO")
             If _ChildTable.Rows(i).Item("CCC_ANSWER") = "Y" Then
                 If Not IsNothing(_YesCheckbox) Then
                     _YesCheckbox.Checked = True
@@ -1513,10 +1505,6 @@ Partial Public Class BloodBank_DonorRegistration
             TblInner1 = DirectCast(PlhQuestionnaire.FindControl("TblInner1"), HtmlTable)
             Dim TblInner2 As New HtmlTable
             TblInner2 = DirectCast(PlhQuestionnaire.FindControl("TblInner2"), HtmlTable)
-            Dim c As Integer
-            Dim c1 As Integer
-            c = 0
-            c1 = 0
             If Not IsNothing(TblInner1) Then
                 For i As Integer = 0 To TblInner1.Controls.Count - 1
                     Dim BloodDQ As New BloodBankDonorQuestionnaire
@@ -1560,7 +1548,6 @@ Partial Public Class BloodBank_DonorRegistration
                     End If
                     BloodDQ.ModuleCode = "BB"
                     BloodDQ.UserCode = Session("UserCode")
-                    c = i
                     _BloodBankDonorDQ.Add(BloodDQ)
                 Next
             End If
@@ -1609,7 +1596,6 @@ Partial Public Class BloodBank_DonorRegistration
                     End If
                     BloodDQ.ModuleCode = "BB"
                     BloodDQ.UserCode = Session("UserCode")
-                    c1 = i
                     _BloodBankDonorDQ.Add(BloodDQ)
                 Next
 
@@ -1680,8 +1666,6 @@ Partial Public Class BloodBank_DonorRegistration
 
 
             'Insert BloodBankDonor End'
-            Dim _questList As List(Of BloodBankDonorQuestionnaire)
-            _questList = _BloodBankDonorDQ
             Dim _Done As Boolean
             If Val(hidEditval.Value) > 0 Then
                 _Done = _Bloodbankbll.InsertBloodBankDonors(_BloodBankDonorDto, hidEditval.Value, _BloodBankDonorDQ, Trim(Session("HoCode")))
@@ -1751,8 +1735,7 @@ Partial Public Class BloodBank_DonorRegistration
                 txtCity.Value = IIf(IsDBNull(_Table.Rows(0).Item("REGION")), "", _Table.Rows(0).Item("REGION"))
                 txtDOB.Value = _genFunc.GetDateString(_Table.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy")
                 hdnDOB.Value = _genFunc.GetDateString(_Table.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy")
-                Dim _genFunc1 As New GenFunction
-                _genFunc1.RunScript(Me, "$('#txtDOB').blur();", True)
+                _genFunc.RunScript(Me, "$('#txtDOB').blur();", True)
                 txtRegDate.Value = _genFunc.GetDateString(_Table.Rows(0).Item("PTD_DATE").ToString(), "dd/MM/yyyy")
                 txtNationality.Value = IIf(IsDBNull(_Table.Rows(0).Item("PTC_NATIONALITY")), "", _Table.Rows(0).Item("PTC_NATIONALITY"))
                 hidNationality.Value = IIf(IsDBNull(_Table.Rows(0).Item("NATIONALCODE")), "", _Table.Rows(0).Item("NATIONALCODE"))

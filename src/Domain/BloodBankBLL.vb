@@ -63,7 +63,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' <summary>The active questions of the module; in edit mode ("E") also those the donor has answered.</summary>
         Public Function GetDonorQuestionnaire(ByVal moduleCode As String, ByVal hoCode As String, ByVal donorId As String, ByVal mode As String) As DataTable
             Return Db.Table("SELECT ccn_slno AS ""CCN_SLNO"", ccc_desc AS ""CCC_DESC"", ccc_descreglang AS ""CCC_DESCREGLANG"", ccc_controltype AS ""CCC_CONTROLTYPE"", " &
-                "ccc_gendertype AS ""CCC_GENDERTYPE"", ccc_answer AS ""CCC_ANSWER"", ccc_yesquest AS ""CCC_YESQUEST"", ccc_noquest AS ""CCC_NOQUEST"", ccc_status AS ""CCC_STATUS"" " &
+                "ccc_gendertype AS ""CCC_GENDERTYPE"", ccc_answer AS ""CCC_ANSWER"", ccc_yesquest AS ""CCC_YESQUEST"", ccc_noquest AS ""CCC_NOQUEST"" " &
                 "FROM questionnaire q WHERE module_code = @p0 AND (ccc_status = 'A' OR (@p3 = 'E' AND EXISTS (SELECT 1 FROM donor_answer a " &
                 "WHERE a.ccn_slno = q.ccn_slno AND a.ho_code = @p1 AND a.dnc_code = @p2))) ORDER BY ccn_slno", moduleCode, hoCode, donorId, mode)
         End Function
